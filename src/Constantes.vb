@@ -1,0 +1,5 @@
+Public Class Constantes
+
+    Public Const RolAdministrador As String = "Administrador"
+
+End Class
